@@ -210,8 +210,8 @@ Public Class frmMain
 
                     ' The deleted path is always the name-based one, even when GUID names are on.
                     ' Example: a.png in D:\out with "jpg" gives D:\out\a.jpg.
-                    If System.IO.File.Exists(di.FullName & "\" & Path.GetFileNameWithoutExtension(imageSrc) & "." & cmbOutputType.Text) Then
-                        System.IO.File.Delete(di.FullName & "\" & Path.GetFileNameWithoutExtension(imageSrc) & "." & cmbOutputType.Text)
+                    If System.IO.File.Exists(Path.Combine(di.FullName, Path.GetFileNameWithoutExtension(imageSrc) & "." & cmbOutputType.Text)) Then
+                        System.IO.File.Delete(Path.Combine(di.FullName, Path.GetFileNameWithoutExtension(imageSrc) & "." & cmbOutputType.Text))
                     End If
                 End If
 
@@ -222,9 +222,9 @@ Public Class frmMain
                         ' A new GUID per file keeps outputs apart when subfolders hold files with
                         ' the same name.
                         gen = Guid.NewGuid()
-                        mImage.Write(di.FullName & "\" & gen.ToString & "." & cmbOutputType.Text)
+                        mImage.Write(Path.Combine(di.FullName, gen.ToString & "." & cmbOutputType.Text))
                     Else
-                        mImage.Write(di.FullName & "\" & Path.GetFileNameWithoutExtension(imageSrc) & "." & cmbOutputType.Text)
+                        mImage.Write(Path.Combine(di.FullName, Path.GetFileNameWithoutExtension(imageSrc) & "." & cmbOutputType.Text))
                     End If
 
 

@@ -157,4 +157,58 @@ Public Class frmMainTests
                      End Sub)
     End Sub
 
+    Private Function OutputNames() As String()
+        Return Directory.GetFiles(outputFolder).Select(AddressOf Path.GetFileName).OrderBy(Function(name) name).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Convert_WritesEachListedImageInTheChosenFormat_ReportsAFailedFileAndGoesOn()
+        UiThread.Run(Sub()
+                         Using window As frmMain = OpenWindow()
+                             window.cmbOutputType.SelectedIndex = window.cmbOutputType.FindStringExact("bmp")
+                             File.Delete(Path.Combine(inputFolder, "b.jpg"))
+
+                             Dim captions As List(Of String) = UiThread.Answering(AddressOf window.btnConvert.PerformClick)
+                             Assert.Equal({"Error Converting Image", "Conversion success"}, captions)
+                             Assert.Equal({"a.bmp", "c.bmp"}, OutputNames())
+                             Using written As Image = Image.FromFile(Path.Combine(outputFolder, "a.bmp"))
+                                 Assert.Equal(ImageFormat.Bmp, written.RawFormat)
+                                 Assert.Equal(New Size(64, 48), written.Size)
+                             End Using
+                         End Using
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CreateGUIDs_NamesEachOutputByANewGuid()
+        UiThread.Run(Sub()
+                         ProgramSettings.Default.GenerateGUIDs = True
+                         Using window As frmMain = OpenWindow()
+                             UiThread.Answering(AddressOf window.btnConvert.PerformClick)
+                             Dim names As String() = OutputNames()
+                             Assert.Equal(3, names.Length)
+                             Assert.All(names, Sub(name) Assert.True(Guid.TryParse(Path.GetFileNameWithoutExtension(name), Nothing) AndAlso name.EndsWith(".jpg")))
+                         End Using
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OverwriteFiles_DeletesTheEarlierOutputOfTheSameNameOnlyWhenChecked()
+        ' A write replaces an existing file anyway; the delete shows where the new output takes a GUID name.
+        UiThread.Run(Sub()
+                         ProgramSettings.Default.GenerateGUIDs = True
+                         Dim earlier As String = Path.Combine(outputFolder, "a.jpg")
+                         File.WriteAllText(earlier, "earlier output")
+                         Using window As frmMain = OpenWindow()
+                             UiThread.Answering(AddressOf window.btnConvert.PerformClick)
+                             Assert.True(File.Exists(earlier))
+
+                             window.chkOverwriteFiles.Checked = True
+                             UiThread.Answering(AddressOf window.btnConvert.PerformClick)
+                             Assert.False(File.Exists(earlier))
+                             Assert.True(ProgramSettings.Default.OverwriteFiles)
+                         End Using
+                     End Sub)
+    End Sub
+
 End Class
