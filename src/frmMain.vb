@@ -139,6 +139,7 @@ Public Class frmMain
         Try
 
             Dim imageCheck As MagickImage = New MagickImage(filename)
+            imageCheck.Dispose()
 
         Catch e As Exception
 
@@ -185,7 +186,9 @@ Public Class frmMain
         ' This is false when nothing is selected or the file has been removed since listing.
         If System.IO.File.Exists(lbImages.SelectedItem) Then
 
+            Dim previousImage As Image = pbPreview.Image
             pbPreview.Image = Image.FromFile(lbImages.SelectedItem)
+            If previousImage IsNot Nothing Then previousImage.Dispose()
             pbPreview.SizeMode = PictureBoxSizeMode.StretchImage
 
         End If
@@ -205,6 +208,7 @@ Public Class frmMain
                 ' A listed file that GDI+ cannot open fails here and is reported, skipping its
                 ' conversion.
                 img = Bitmap.FromFile(imageSrc)
+                img.Dispose()
 
                 If chkOverwriteFiles.Checked Then
 
