@@ -197,8 +197,16 @@ Public Class frmMain
 
     Private Sub btnConvert_Click(sender As Object, e As EventArgs) Handles btnConvert.Click
 
-        Dim di As DirectoryInfo = New DirectoryInfo(txtOutputDirectory.Text)
+        Dim di As DirectoryInfo
         Dim gen As Guid
+        Dim conversionFailed As Boolean
+
+        Try
+            di = New DirectoryInfo(txtOutputDirectory.Text)
+        Catch ex As Exception
+            MessageBox.Show("Please re-enter a valid directory file.", "Directory Does Not Exist!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
+        End Try
 
         For Each imageSrc As String In lbImages.Items
 
@@ -234,11 +242,14 @@ Public Class frmMain
 
                 End Using
             Catch ex As Exception
+                conversionFailed = True
                 MessageBox.Show("Exception occured converting " & imageSrc & ".", "Error Converting Image", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         Next
-        MessageBox.Show("Image conversion successful!", "Conversion success", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If Not conversionFailed Then
+            MessageBox.Show("Image conversion successful!", "Conversion success", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
     End Sub
 
 End Class

@@ -150,18 +150,22 @@ Public Class frmMainTests
     End Sub
 
     <Fact>
-    Public Sub Convert_WritesEachListedImageInTheChosenFormat_ReportsAFailedFileAndGoesOn()
+    Public Sub Convert_WritesEachListedImageInTheChosenFormat_ReportsAFailedFileAndGoesOn_RefusesAnEmptyOutputFolder()
         InWindow(Sub(window)
                      window.cmbOutputType.SelectedIndex = window.cmbOutputType.FindStringExact("bmp")
                      File.Delete(Path.Combine(inputFolder, "b.jpg"))
 
                      Dim captions As List(Of String) = UiThread.Answering(AddressOf window.btnConvert.PerformClick)
-                     Assert.Equal({"Error Converting Image", "Conversion success"}, captions)
+                     Assert.Equal({"Error Converting Image"}, captions)
                      Assert.Equal({"a.bmp", "c.bmp"}, OutputNames())
                      Using written As Image = Image.FromFile(Path.Combine(outputFolder, "a.bmp"))
                          Assert.Equal(ImageFormat.Bmp, written.RawFormat)
                          Assert.Equal(New Size(64, 48), written.Size)
                      End Using
+
+                     ' Mono's folder dialog answers OK with an empty path when nothing is chosen.
+                     window.txtOutputDirectory.Text = ""
+                     Assert.Equal({"Directory Does Not Exist!"}, UiThread.Answering(AddressOf window.btnConvert.PerformClick))
                  End Sub)
     End Sub
 
