@@ -198,7 +198,6 @@ Public Class frmMain
     Private Sub btnConvert_Click(sender As Object, e As EventArgs) Handles btnConvert.Click
 
         Dim di As DirectoryInfo
-        Dim gen As Guid
         Dim conversionFailed As Boolean
 
         Try
@@ -233,8 +232,7 @@ Public Class frmMain
 
                         ' A new GUID per file keeps outputs apart when subfolders hold files with
                         ' the same name.
-                        gen = Guid.NewGuid()
-                        mImage.Write(Path.Combine(di.FullName, gen.ToString & "." & cmbOutputType.Text))
+                        mImage.Write(Path.Combine(di.FullName, Guid.NewGuid().ToString & "." & cmbOutputType.Text))
                     Else
                         mImage.Write(Path.Combine(di.FullName, Path.GetFileNameWithoutExtension(imageSrc) & "." & cmbOutputType.Text))
                     End If
