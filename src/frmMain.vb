@@ -171,7 +171,7 @@ Public Class frmMain
         Catch ue As UnauthorizedAccessException
             ' GetFiles throws before any file is listed, so one folder it cannot read leaves the
             ' list empty.
-            MessageBox.Show("Unauthorized access to file excpetion caught. " & ue.Message.ToString)
+            MessageBox.Show("Unauthorized access to file excpetion caught. " & ue.Message)
         Catch ex As Exception
             'Simply do not add files to listbox
             MessageBox.Show("Exception handled while validating image files.")
